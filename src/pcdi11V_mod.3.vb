@@ -2,7 +2,7 @@ Imports System.IO.Ports
 ''' <summary>
 ''' This module holds the routine that fills Form1 from avrDataString for this controller type.
 ''' </summary>
-Module pcdi11V_mod
+Partial Module pcdi11V_mod
 
 
     '============================================================================================

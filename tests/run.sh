@@ -1,0 +1,10 @@
+#!/bin/bash
+# Builds the program and its tests, then runs the tests under Mono in a virtual X display.
+set -e
+cd "$(dirname "$0")"
+dotnet build DalveLin.Tests.vbproj
+set -o pipefail
+xvfb-run -a mono bin/Debug/net48/xunit.console.exe bin/Debug/net48/DalveLin.Tests.dll | tee /tmp/dalvelin-tests.log
+# the runner's totals, in the plain form "N passed, N failed"
+sed -n 's/.*Total: \([0-9]*\), Errors: \([0-9]*\), Failed: \([0-9]*\),.*/\1 \2 \3/p' /tmp/dalvelin-tests.log |
+    awk '{ print $1 - $2 - $3 " passed, " $2 + $3 " failed" }'
