@@ -1,9 +1,14 @@
+Imports System.IO.Ports
 ''' <summary>
 ''' The program's main window: a row of boxes for each line of the settings text, in the order of
 ''' its tags. ShowDataString_pcdi11v fills the boxes and CollectData_pcdi11v reads them back.
 ''' </summary>
 Public Class Form1
     Inherits Form
+
+    ' the serial link to the controller, on the top row
+    Friend PortName As TextBox
+    Friend WithEvents ReadButton, WriteButton As Button
 
     ' one row for each line of the settings text, from 05 to 2d
     Friend StaticAngle As NumericUpDown
@@ -53,6 +58,20 @@ Public Class Form1
         Text = "Ignition settings"
         AutoScroll = True
         ClientSize = New Size(1120, 720)
+
+        Caption(0, "serial port")
+        PortName = New TextBox()
+        PortName.Location = New Point(214, 8)
+        PortName.Width = 292
+        Controls.Add(PortName)
+        ReadButton = New Button()
+        ReadButton.Text = "Read"
+        ReadButton.Location = New Point(510, 6)
+        Controls.Add(ReadButton)
+        WriteButton = New Button()
+        WriteButton.Text = "Write"
+        WriteButton.Location = New Point(584, 6)
+        Controls.Add(WriteButton)
 
         Caption(1, "05: static angle")
         StaticAngle = Box(1, 1, 0, 6553.5D, 1)
@@ -388,6 +407,59 @@ Public Class Form1
         Pv5Rpm8 = Box(41, 8, 0, 25500, 0)
 
     End Sub
+
+    ' Reads the controller's versions and its image, and shows its settings. The answer's fourth
+    ' line is the whole image, byte 0 first: bytes 0 and 1 are the data version, and the
+    ' decoder's offsets start at byte 2.
+    Private Sub ReadButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ReadButton.Click
+        Dim answer() As String
+
+        Try
+            answer = Exchange("R", 4)
+            AvrDeviceVerTxt = answer(0)
+            AvrBootVer = answer(1)
+            AvrSoftwareVer = answer(2)
+            AvrDataVer = ConvertStrToDec(answer(3).Substring(0, 2)).ToString("00") & ConvertStrToDec(answer(3).Substring(2, 2)).ToString("00")
+            avrEepDataString = answer(3).Substring(4)
+            avrDataString = ConvertAvrEepDataToString_pcdi11v(avrEepDataString)
+            ShowDataString_pcdi11v()
+        Catch ex As Exception
+            MsgBox("Read failed: " & ex.Message, MsgBoxStyle.OkOnly, "Error!")
+        End Try
+    End Sub
+
+    ' Collects the settings into the image and sends it whole, two hex digits a byte; the
+    ' controller stores it and answers OK.
+    Private Sub WriteButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles WriteButton.Click
+        Dim request As String = "W"
+
+        Try
+            CollectData_pcdi11v()
+            ConvertAvrStringToEepData_pcdi11V(avrDataString)
+            For i As Integer = 0 To dataArraySize - 1
+                request = request & dataArray(i).ToString("X2")
+            Next
+            If Exchange(request, 1)(0) <> "OK" Then Throw New Exception("the controller did not store the image")
+        Catch ex As Exception
+            MsgBox("Write failed: " & ex.Message, MsgBoxStyle.OkOnly, "Error!")
+        End Try
+    End Sub
+
+    ' Sends one line to the controller on the port typed in PortName and gives the lines of its
+    ' answer. The port is open for this one exchange.
+    Private Function Exchange(ByVal request As String, ByVal lines As Integer) As String()
+        Dim answer(lines - 1) As String
+
+        Using port As New SerialPort(PortName.Text, 9600, Parity.None, 8, StopBits.One)
+            port.ReadTimeout = 3000
+            port.Open()
+            port.WriteLine(request)
+            For i As Integer = 0 To lines - 1
+                answer(i) = port.ReadLine().TrimEnd(ControlChars.Cr)
+            Next
+        End Using
+        Return answer
+    End Function
 
     ' Puts the line's name at the left of its row.
     Private Sub Caption(ByVal row As Integer, ByVal name As String)
