@@ -257,8 +257,8 @@ Partial Module pcdi11V_mod
 
         dataArray(421) = 0
 
-        ' Seven entries fill 360–366 only, so byte 367 is not written in this method.
-        For i As Byte = 0 To 6                           ' correct power off duration
+        ' Eight entries fill 360–367, like the tables that follow.
+        For i As Byte = 0 To 7                           ' correct power off duration
             dataArray(360 + i) = 100
         Next
 

@@ -61,7 +61,7 @@ Public Class ModuleTests
         For i As Integer = 0 To 4
             image(355 + i) = 4 + i                  ' pv points
         Next
-        For i As Integer = 0 To 6
+        For i As Integer = 0 To 7
             image(360 + i) = 100
         Next
         For i As Integer = 0 To 39
@@ -150,6 +150,7 @@ Public Class ModuleTests
         Assert.Equal(5, dataArray(332))
         Assert.Equal(2, dataArray(354))
         Assert.Equal(100, dataArray(366))
+        Assert.Equal(100, dataArray(367))
         Assert.Equal(90, dataArray(415))
         Array.Clear(dataArray, 0, dataArray.Length)
     End Sub
