@@ -1,5 +1,3 @@
-Imports System.Math
-
 Partial Module pcdi11V_mod
 
     ''' <summary>

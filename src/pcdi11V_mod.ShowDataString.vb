@@ -1,4 +1,3 @@
-Imports System.IO.Ports
 ''' <summary>
 ''' This module holds the routine that fills Form1 from avrDataString for this controller type.
 ''' </summary>
