@@ -44,9 +44,9 @@ Partial Module pcdi11V_mod
 
         ' The fixed word &H00AA (170) goes into every entry of this 24-byte table. Nothing is read
         ' from the dump for it.
-        For iii As Byte = 0 To 11                  ' calib out curent low
-            dataArray(8 + 2 * iii) = &HAA
-            dataArray(9 + 2 * iii) = &H0
+        For i As Byte = 0 To 11                  ' calib out curent low
+            dataArray(8 + 2 * i) = &HAA
+            dataArray(9 + 2 * i) = &H0
         Next
 
         ' Each of these tables holds 12 little-endian words (24 bytes), so they start 24 apart: 8,
@@ -67,9 +67,9 @@ Partial Module pcdi11V_mod
             dataArray(57 + 2 * i) = (i_temp And &HFF00) >> 8
         Next
 
-        For iii As Byte = 0 To 11                  ' calib out curent high
-            dataArray(80 + 2 * iii) = &HAA
-            dataArray(81 + 2 * iii) = &H0
+        For i As Byte = 0 To 11                  ' calib out curent high
+            dataArray(80 + 2 * i) = &HAA
+            dataArray(81 + 2 * i) = &H0
         Next
 
         For i As Byte = 0 To 11                  ' calib adc high
@@ -88,9 +88,9 @@ Partial Module pcdi11V_mod
             dataArray(129 + 2 * i) = (i_temp And &HFF00) >> 8
         Next
 
-        For iii As Byte = 0 To 11                  ' init current
-            dataArray(152 + 2 * iii) = &HAA
-            dataArray(153 + 2 * iii) = &H0
+        For i As Byte = 0 To 11                  ' init current
+            dataArray(152 + 2 * i) = &HAA
+            dataArray(153 + 2 * i) = &H0
         Next
 
         For i As Byte = 0 To 11                  ' init current low
