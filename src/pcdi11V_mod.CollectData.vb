@@ -221,8 +221,8 @@ Partial Module pcdi11V_mod
 
         ' Checkboxes are written as 0 or 1. CStr on a Boolean would give "True" or "False"
         ' instead.
-        x = CStr(0)
-        If Form1.TpsEnable.Checked = True Then x = CStr(1)
+        x = "0"
+        If Form1.TpsEnable.Checked = True Then x = "1"
         avrDataString = avrDataString & "17: " & x & " <enable TPS>" & vbCrLf
 
         ' The closed-throttle value is written before the open value. Row 19 follows it.
@@ -235,8 +235,8 @@ Partial Module pcdi11V_mod
         x = CStr(Form1.ShiftKillTime.Value)
         avrDataString = avrDataString & "1a: " & x & " <kill time>" & vbCrLf
 
-        x = CStr(0)
-        If Form1.IgnMapSw.Checked = True Then x = CStr(1)
+        x = "0"
+        If Form1.IgnMapSw.Checked = True Then x = "1"
         avrDataString = avrDataString & "1b: " & x & " <ign sw>" & vbCrLf
 
         ' This works the same way as the static angle on row 05. The text is the control value,
@@ -264,8 +264,8 @@ Partial Module pcdi11V_mod
         x = CStr(Form1.PvDeviation.Value)
         avrDataString = avrDataString & "21: " & x & " <pv deviation>" & vbCrLf
 
-        x = CStr(0)
-        If Form1.PowerUpTest.Checked = True Then x = CStr(1)
+        x = "0"
+        If Form1.PowerUpTest.Checked = True Then x = "1"
         avrDataString = avrDataString & "22: " & x & " <pv test>" & vbCrLf
 
         ' There are five point counts, one for each power-valve map. The angle and rpm rows below

@@ -199,8 +199,7 @@ Partial Module pcdi11V_mod
         length1 = GetDataLength(dataString, dec_pnt1)
         ' Multiplication binds tighter than And, so only the low byte of value × 10 is kept: 12.5
         ' gives 125, but 30 gives 300 And 255 = 44.
-        i_temp = dataString.Substring(dec_pnt1, length1) * 10 And &HFF
-        dataArray(342) = i_temp
+        dataArray(342) = dataString.Substring(dec_pnt1, length1) * 10 And &HFF
 
         dec_pnt1 = GetDataPosition(dataString, "1d:")
         length1 = GetDataLength(dataString, dec_pnt1)
